@@ -38,7 +38,7 @@ Public Class cPrintFactClient
             ' The join yields one row per linked delivery, so an invoice can repeat inside a
             ' client group. The GroupBy on fact.id further down removes those repeats.
             Dim factsGroupedByClient = From fact In tFact Join l In tLiv On fact.id Equals l.idFact _
-                                       Where (fact.type = 5 Or fact.type = 6) _
+                                       Where (fact.Kind = 5 Or fact.Kind = 6) _
                                         And fact.dateFact >= startDate.Date _
                                         And fact.dateFact <= endDate.Date _
                                         And fact.numero <> "-1" _

@@ -1,0 +1,15 @@
+Imports Syvoza.slBase.extDefs
+Imports Xunit
+
+Public Class MenuTests
+
+    <Fact>
+    Public Sub AddMenuItems_AddsSendAndUpdateButtonsWithImages()
+        Dim buttons As New List(Of cMenuDest)
+        frmDetail.AddMenuItems(buttons)
+        Assert.Equal({"SendFact", "UpdateExtModule"}, buttons.Select(Function(b) b.FunctionName))
+        Assert.Equal({"Envoi Factures", "Mise à jour"}, buttons.Select(Function(b) b.Text))
+        Assert.All(buttons, Sub(b) Assert.Equal(32, b.Image.Width))
+    End Sub
+
+End Class
