@@ -1,6 +1,9 @@
 Imports Syvoza.slBase.extDefs
 Imports Xunit
 
+' The module keeps its state in Shared members: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class MenuTests
 
     <Fact>
