@@ -56,6 +56,7 @@ Partial Class frmGenGCFact
         '
         Me.pnlGenActive.Controls.Add(Me.txtHeureGen)
         Me.pnlGenActive.Controls.Add(Me.Label2)
+        Me.pnlGenActive.Enabled = False
         Me.pnlGenActive.Location = New System.Drawing.Point(33, 30)
         Me.pnlGenActive.Name = "pnlGenActive"
         Me.pnlGenActive.Size = New System.Drawing.Size(222, 26)
@@ -141,7 +142,6 @@ Partial Class frmGenGCFact
         '
         '_okButton2
         '
-        Me._okButton2.DialogResult = System.Windows.Forms.DialogResult.OK
         Me._okButton2.Location = New System.Drawing.Point(389, 276)
         Me._okButton2.Name = "btOK"
         Me._okButton2.Size = New System.Drawing.Size(75, 23)

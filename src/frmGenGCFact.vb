@@ -25,8 +25,7 @@ Public Class frmGenGCFact
             SyvozaMessage.Show( _
                 "Les paramètres généraux de mail n'ont pas été entrés.", _
                 "Erreur")
-            ' The button's DialogResult is OK, so it is reset here to keep the dialog open.
-            Me.DialogResult = Windows.Forms.DialogResult.None
+            ' The dialog stays open: the button sets no DialogResult, only the end of this handler.
             Exit Sub
         End If
 
@@ -36,6 +35,7 @@ Public Class frmGenGCFact
         Cfg.startTime = CDate(txtHeureGen.Value).ToShortTimeString
         Cfg.MailTitle = tbMailTitle.Text
         Cfg.MailContent = tbMailMessage.Value.ToString
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub btViewLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btViewLog.Click
