@@ -55,6 +55,27 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
+    Public Sub GenerateNow_InTheDialog_SendsTheChosenDays_AndShowsTheLogWhenAClientFails()
+        TestHost.AddInvoice(1, "F1", #12/2/2026#, 1)
+        TestHost.AddInvoice(2, "F2", #12/2/2026#, 9)
+        Dim ui As New UiSteps
+        ui.Add(Of frmGenGCFact)(Sub(f) UiSteps.Find(Of Button)(f, "btGenerateNow").PerformClick())
+        ui.Add(Of frmEnterDates)(
+            Sub(f)
+                For Each picker In f.Controls.OfType(Of DateTimePicker)()
+                    picker.Value = #12/2/2026#
+                Next
+                f.AcceptButton.PerformClick()
+            End Sub)
+        ui.Add(Function(f) f.Text = "Erreur de génération", Sub(f) f.Close())
+        ui.Add(Of frmGenGCFact)(Sub(f) UiSteps.Find(Of Button)(f, "btCancel").PerformClick())
+        frmDetail.SendFact()
+        Assert.True(ui.AllDone)
+        Assert.Contains("Dupont 20261202.pdf", MailTo("dupont@example.org"))
+        Assert.True(TestHost.IsSent(1))
+    End Sub
+
+    <Fact>
     Public Sub Forced_SendsInvoicesAlreadySent()
         TestHost.AddInvoice(1, "F1", #12/2/2026#, 1, sent:=True)
         Assert.True(cPrintFactClient.ProcessSendMails(#12/2/2026#, #12/2/2026#, True))
