@@ -16,42 +16,21 @@ Namespace Syvoza.Detail.dtBons2
     End Class
 
     ''' <summary>
-    ''' Invoice of deliveries.
+    ''' What both invoice forms share: printing an invoice without showing the form.
     ''' </summary>
-    Public Class FrmDetailFa
+    Public MustInherit Class FrmInvoicePrint
         Inherits Form
 
-        Public Property LastPrintFactOptions As FrmPrintFactOptions.PrintFactOption
         Public Property OutputFile As String
 
         ''' <summary>
         ''' Prints invoice id to a new temporary PDF, named in OutputFile, and shows no window.
         ''' </summary>
         Public Overloads Sub ShowDialog(id As Integer, mode As AutoPrintMode)
-            OutputFile = InvoicePdf.Write(id)
+            OutputFile = Write(id)
         End Sub
-    End Class
 
-    ''' <summary>
-    ''' Invoice typed in freely.
-    ''' </summary>
-    Public Class FrmDetailFaLibre
-        Inherits Form
-
-        Public Property SkipPrintOpt As Boolean
-        Public Property OutputFile As String
-
-        ''' <summary>
-        ''' Prints invoice id to a new temporary PDF, named in OutputFile, and shows no window.
-        ''' </summary>
-        Public Overloads Sub ShowDialog(id As Integer, mode As AutoPrintMode)
-            OutputFile = InvoicePdf.Write(id)
-        End Sub
-    End Class
-
-    Friend Module InvoicePdf
-
-        Function Write(id As Integer) As String
+        Private Shared Function Write(id As Integer) As String
             Dim numero As String, dateFact As Date, montant As Decimal
             Using cx As New SqlCeConnection With {.ConnectionString = Syvoza.slConnect.defs.gDBConfigMgr.cxString}
                 cx.Open()
@@ -98,6 +77,24 @@ Namespace Syvoza.Detail.dtBons2
                 Return File.ReadAllBytes("/usr/share/fonts/truetype/dejavu/DejaVuSans.ttf")
             End Function
         End Class
-    End Module
+    End Class
+
+    ''' <summary>
+    ''' Invoice of deliveries.
+    ''' </summary>
+    Public Class FrmDetailFa
+        Inherits FrmInvoicePrint
+
+        Public Property LastPrintFactOptions As FrmPrintFactOptions.PrintFactOption
+    End Class
+
+    ''' <summary>
+    ''' Invoice typed in freely.
+    ''' </summary>
+    Public Class FrmDetailFaLibre
+        Inherits FrmInvoicePrint
+
+        Public Property SkipPrintOpt As Boolean
+    End Class
 
 End Namespace
