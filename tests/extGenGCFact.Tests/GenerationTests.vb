@@ -87,11 +87,11 @@ Public Class GenerationTests
     Public Sub MailFailure_FailsAndLeavesInvoicesUnsent_AndRemovesTheInvoiceFiles()
         TestHost.AddInvoice(1, "F1", #12/2/2026#, 1)
         smtp.Dispose()
-        Dim tempFiles = Directory.GetFiles(Path.GetTempPath()).Length
+        Dim tempFiles = Directory.GetFiles(Path.GetTempPath(), "tmp*.tmp").Length
         Assert.False(cPrintFactClient.ProcessSendMails(#12/2/2026#, #12/2/2026#))
         Assert.Contains("ERREUR d'envoi", cPrintFactClient.GenerationLog)
         Assert.False(TestHost.IsSent(1))
-        Assert.Equal(tempFiles, Directory.GetFiles(Path.GetTempPath()).Length)
+        Assert.Equal(tempFiles, Directory.GetFiles(Path.GetTempPath(), "tmp*.tmp").Length)
     End Sub
 
     <Fact>
