@@ -35,8 +35,9 @@ Public Class frmHost
         Controls.Add(tabs)
         For Each tabDests In buttons.GroupBy(Function(b) b.TabName)
             Dim page As New FlowLayoutPanel With {.Dock = DockStyle.Fill}
-            tabs.TabPages.Add(New TabPage(tabDests.Key))
-            tabs.TabPages(tabs.TabPages.Count - 1).Controls.Add(page)
+            Dim tabPage As New TabPage(tabDests.Key)
+            tabPage.Controls.Add(page)
+            tabs.TabPages.Add(tabPage)
             For Each groupDests In tabDests.GroupBy(Function(b) b.GroupName)
                 Dim box As New GroupBox With {.Text = groupDests.Key, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
                 Dim row As New FlowLayoutPanel With {.Location = New Point(3, 16), .AutoSize = True, .WrapContents = False}
