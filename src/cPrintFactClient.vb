@@ -64,9 +64,12 @@ Public Class cPrintFactClient
 
                     log.AppendLine()
                     log.AppendLine("Client: " & mag.raison_sociale)
-                    ' Strips these characters from the client name because it becomes part of
-                    ' the file name.
+                    ' Replaces these characters, and any other that a file name may not hold, in
+                    ' the client name because it becomes part of the file name.
                     Dim clientName = mag.raison_sociale.Replace("*", " ").Replace("\", " ").Replace("?", " ")
+                    For Each c In Path.GetInvalidFileNameChars()
+                        clientName = clientName.Replace(c, " "c)
+                    Next
                     Dim savedGCFile As String
                     Dim suffix2 As String = ""
                     Dim fileCounter As Integer = 0

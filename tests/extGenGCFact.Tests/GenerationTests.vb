@@ -105,6 +105,14 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
+    Public Sub ClientNameWithACharacterBarredFromFileNames_IsSentUnderAFileNameWithoutIt()
+        TestHost.AddClient(3, "Durand/Fils", "durand@example.org")
+        TestHost.AddInvoice(1, "F1", #12/2/2026#, 3)
+        Assert.True(cPrintFactClient.ProcessSendMails(#12/2/2026#, #12/2/2026#), cPrintFactClient.GenerationLog)
+        Assert.Contains("Durand Fils 20261202.pdf", MailTo("durand@example.org"))
+    End Sub
+
+    <Fact>
     Public Sub NoInvoiceInRange_Succeeds_AndEachRunIsAppendedToTheLog()
         TestHost.AddInvoice(1, "F1", #12/1/2026#, 1)
         Assert.True(cPrintFactClient.ProcessSendMails(#12/2/2026#, #12/3/2026#))
