@@ -60,11 +60,22 @@ Public Class frmDetail
             ' Stopped while mails are sent so no tick fires during the run.
             genTimer.Stop()
             cPrintFactClient.Config = Config
-            cPrintFactClient.ProcessSendMails()
+            Try
+                ' From the day of the planned run to today, so that a late tick or missed days
+                ' also send the invoices of those days.
+                cPrintFactClient.ProcessSendMails(_nextGeneration, Now)
+            Catch ex As Exception
+                ' A run that fails as a whole (database out of reach, log not written) goes to the
+                ' log when it can, and the next run is planned all the same.
+                Try
+                    IO.File.AppendAllText(gGenGCLogFile, cPrintFactClient.GenerationLog & "ERREUR générale: " & ex.ToString & vbNewLine)
+                Catch
+                End Try
+            End Try
             ' loop until nextGeneration >= now
             While _nextGeneration.CompareTo(Now) < 0
                 ' Moves forward whole days until the next run is in the future, so a gap of
-                ' several days gives only one run.
+                ' several days gives only one run, which covers them all.
                 _nextGeneration = _nextGeneration.AddDays(1)
             End While
             genTimer.Start()

@@ -140,14 +140,32 @@ Public Class GenerationTests
         Assert.True(TestHost.IsSent(2))
     End Sub
 
-    <Fact>
-    Public Sub TimerTick_OnceTheHourHasPassed_SendsTodaysInvoices_AndMovesTheRunToTheNextDay()
-        TestHost.AddInvoice(1, "F1", Today, 1)
+    ''' <summary>
+    ''' The timer's tick with the planned run set to the given moment; returns the next planned run.
+    ''' </summary>
+    Private Function Tick(plannedRun As Date) As Date
         Dim nextGeneration = GetType(frmDetail).GetField("_nextGeneration", BindingFlags.NonPublic Or BindingFlags.Static)
-        nextGeneration.SetValue(Nothing, Now.AddHours(-1))
+        nextGeneration.SetValue(Nothing, plannedRun)
         GetType(frmDetail).GetMethod("genTimer_Tick", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, {Nothing, EventArgs.Empty})
-        Assert.True(TestHost.IsSent(1), cPrintFactClient.GenerationLog)
-        Assert.InRange(CDate(nextGeneration.GetValue(Nothing)), Now.AddHours(22), Now.AddHours(23))
+        Return CDate(nextGeneration.GetValue(Nothing))
+    End Function
+
+    <Fact>
+    Public Sub TimerTick_OnceTheHourHasPassed_SendsTheInvoicesFromThePlannedDayToToday_AndMovesTheRunToTheNextDay()
+        TestHost.AddInvoice(1, "F1", Today.AddDays(-1), 1)
+        TestHost.AddInvoice(2, "F2", Today, 1)
+        Dim nextRun = Tick(Now.AddDays(-1).AddHours(-1))
+        Assert.True(TestHost.IsSent(1) And TestHost.IsSent(2), cPrintFactClient.GenerationLog)
+        Assert.InRange(nextRun, Now.AddHours(22), Now.AddHours(23))
+    End Sub
+
+    <Fact>
+    Public Sub TimerTick_WhenTheRunFails_LogsTheError_AndPlansTheNextRun()
+        TestHost.Execute("DROP TABLE LivraisonRetour")
+        Dim nextRun = Tick(Now.AddHours(-1))
+        Assert.Contains("ERREUR générale", File.ReadAllText(factFolder & "\GenFactAuto.log"))
+        Assert.InRange(nextRun, Now.AddHours(22), Now.AddHours(23))
+        Assert.True(CType(GetType(frmDetail).GetProperty("genTimer", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Timer).Enabled)
     End Sub
 
 End Class

@@ -49,7 +49,7 @@ Friend Module TestHost
         End Using
     End Function
 
-    Private Sub Execute(sql As String, ParamArray values() As Object)
+    Sub Execute(sql As String, ParamArray values() As Object)
         Using cx As New SqliteConnection("Data Source=" & dbFile)
             cx.Open()
             Using cmd As New SqliteCommand(sql, cx)
