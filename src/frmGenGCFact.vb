@@ -52,9 +52,14 @@ Public Class frmGenGCFact
                 st.Show("Génération et envoi des factures en cours ...")
                 cPrintFactClient.Config = Cfg
                 ' False means the run failed; GenerationLog then holds the text shown to the user.
-                If Not cPrintFactClient.ProcessSendMails(f.StartDate, f.EndDate, False) Then
-                    SyvozaMessage.Show(cPrintFactClient.GenerationLog, "Erreur de génération")
-                End If
+                Try
+                    If Not cPrintFactClient.ProcessSendMails(f.StartDate, f.EndDate, False) Then
+                        SyvozaMessage.Show(cPrintFactClient.GenerationLog, "Erreur de génération")
+                    End If
+                Catch ex As Exception
+                    ' A run that fails as a whole (database out of reach, log not written) is shown too.
+                    SyvozaMessage.Show(cPrintFactClient.GenerationLog & "ERREUR générale: " & ex.ToString, "Erreur de génération")
+                End Try
                 st.Hide()
             End If
         End Using

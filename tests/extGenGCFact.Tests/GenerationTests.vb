@@ -76,6 +76,19 @@ Public Class GenerationTests
     End Sub
 
     <Fact>
+    Public Sub GenerateNow_WhenTheRunFailsAsAWhole_ShowsTheError_AndHidesTheStatus()
+        TestHost.Execute("DROP TABLE LivraisonRetour")
+        Dim ui As New UiSteps
+        ui.Add(Of frmGenGCFact)(Sub(f) UiSteps.Find(Of Button)(f, "btGenerateNow").PerformClick())
+        ui.Add(Of frmEnterDates)(Sub(f) f.AcceptButton.PerformClick())
+        ui.Add(Function(f) f.Text = "Erreur de génération", Sub(f) f.Close())
+        ui.Add(Of frmGenGCFact)(Sub(f) UiSteps.Find(Of Button)(f, "btCancel").PerformClick())
+        frmDetail.SendFact()
+        Assert.True(ui.AllDone)
+        Assert.DoesNotContain(Application.OpenForms.OfType(Of frmStatus)(), Function(s) s.Visible)
+    End Sub
+
+    <Fact>
     Public Sub Forced_SendsInvoicesAlreadySent()
         TestHost.AddInvoice(1, "F1", #12/2/2026#, 1, sent:=True)
         Assert.True(cPrintFactClient.ProcessSendMails(#12/2/2026#, #12/2/2026#, True))
