@@ -33,7 +33,7 @@ Partial Class frmGenGCFact
         Me.Label3 = New System.Windows.Forms.Label()
         Me.btGenerateNow = New System.Windows.Forms.Button()
         Me.btViewLog = New System.Windows.Forms.Button()
-        Me._okButton2 = New System.Windows.Forms.Button()
+        Me.btOK = New System.Windows.Forms.Button()
         Me.btCancel = New System.Windows.Forms.Button()
         Me.btMailOpt = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
@@ -140,14 +140,14 @@ Partial Class frmGenGCFact
         Me.btViewLog.Text = "Afficher le log ..."
         Me.btViewLog.UseVisualStyleBackColor = True
         '
-        '_okButton2
+        'btOK
         '
-        Me._okButton2.Location = New System.Drawing.Point(389, 276)
-        Me._okButton2.Name = "btOK"
-        Me._okButton2.Size = New System.Drawing.Size(75, 23)
-        Me._okButton2.TabIndex = 11
-        Me._okButton2.Text = "OK"
-        Me._okButton2.UseVisualStyleBackColor = True
+        Me.btOK.Location = New System.Drawing.Point(389, 276)
+        Me.btOK.Name = "btOK"
+        Me.btOK.Size = New System.Drawing.Size(75, 23)
+        Me.btOK.TabIndex = 11
+        Me.btOK.Text = "OK"
+        Me.btOK.UseVisualStyleBackColor = True
         '
         'btCancel
         '
@@ -207,7 +207,7 @@ Partial Class frmGenGCFact
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.btGenerateNow)
         Me.Controls.Add(Me.btViewLog)
-        Me.Controls.Add(Me._okButton2)
+        Me.Controls.Add(Me.btOK)
         Me.Controls.Add(Me.btCancel)
         Me.Controls.Add(Me.Label1)
         Me.Name = "frmGenGCFact"
@@ -231,7 +231,7 @@ Partial Class frmGenGCFact
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents btGenerateNow As System.Windows.Forms.Button
     Friend WithEvents btViewLog As System.Windows.Forms.Button
-    Friend WithEvents _okButton2 As System.Windows.Forms.Button
+    Friend WithEvents btOK As System.Windows.Forms.Button
     Friend WithEvents btCancel As System.Windows.Forms.Button
     Friend WithEvents btMailOpt As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox

@@ -20,7 +20,7 @@ Public Class frmGenGCFact
     ''' <summary>
     ''' Runs before the dialog closes, so the caller saves Cfg only after these fields are copied.
     ''' </summary>
-    Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _okButton2.Click
+    Private Sub btOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOK.Click
         If Not cMailSend.CheckMailConfigFilled Then
             SyvozaMessage.Show( _
                 "Les paramètres généraux de mail n'ont pas été entrés.", _
