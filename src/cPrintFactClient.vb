@@ -71,7 +71,7 @@ Public Class cPrintFactClient
                         clientName = clientName.Replace(c, " "c)
                     Next
                     Dim savedGCFile As String
-                    Dim suffix2 As String = ""
+                    Dim suffix As String = ""
                     Dim fileCounter As Integer = 0
                     If startDate.Date = endDate.Date Then
                         savedGCFile = String.Format("{0}\{1} {2:yyyyMMdd}", factFolder, clientName, startDate)
@@ -80,11 +80,11 @@ Public Class cPrintFactClient
                     End If
                     ' Never overwrites an earlier run. If "Name 20xx.pdf" exists, this tries
                     ' "Name 20xx_1.pdf", then "_2", and so on.
-                    Do While File.Exists(savedGCFile & suffix2 & ".pdf")
+                    Do While File.Exists(savedGCFile & suffix & ".pdf")
                         fileCounter += 1
-                        suffix2 = "_" & fileCounter
+                        suffix = "_" & fileCounter
                     Loop
-                    pdfMerge = savedGCFile & suffix2 & ".pdf"
+                    pdfMerge = savedGCFile & suffix & ".pdf"
                     ' Reused for each client. The Finally block deletes the per-invoice files
                     ' listed here.
                     invoices.Clear()
